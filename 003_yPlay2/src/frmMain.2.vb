@@ -34,8 +34,6 @@ Partial Friend Class frmMain
     ''' DoWork runs off the UI thread, so controls may only be updated from ProgressChanged or
     ''' RunWorkerCompleted. These initializers run before InitializeComponent in New.
     ''' </summary>
-    Private Property BGDur As New BackgroundWorker
-    Private Property BGTrickle As New BackgroundWorker
     Private Runnerfile As String = ""
     Private PreloadFile As String = ""
     Private CurrentFile As String = ""

@@ -12,8 +12,8 @@ Partial Friend Class frmMain
     ''' Being WithEvents, the Handles methods for these workers fire only once an instance is stored
     ''' in this field; a worker kept in a local variable would run without them.
     ''' </summary>
-    Friend WithEvents BGDur As BackgroundWorker
-    Friend WithEvents BGTrickle As BackgroundWorker
+    Friend WithEvents BGDur As New BackgroundWorker
+    Friend WithEvents BGTrickle As New BackgroundWorker
     Private MiniMode As Boolean
     Private StopCopy As Boolean
     Private Copying As Boolean

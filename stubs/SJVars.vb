@@ -57,7 +57,7 @@ Namespace SJVars
             If Not Directory.Exists(Folder) Then Exit Sub
             Dim sRoot As String = Path.GetFullPath(Folder).TrimEnd(Separators)
             For Each sPattern As String In Patterns.Split(";"c)
-                For Each sFile As String In Directory.GetFiles(sRoot, sPattern.Trim, Depth)
+                For Each sFile As String In Directory.GetFiles(sRoot, sPattern.Trim, Depth).OrderBy(Function(f) f, StringComparer.OrdinalIgnoreCase)
                     colFiles.Add(sFile.Substring(sRoot.Length + 1))
                 Next
             Next

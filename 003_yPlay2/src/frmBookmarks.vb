@@ -112,11 +112,15 @@ Friend Class frmBookmarks
 		
 		If lstBM.Items.Count = 0 Then Return -1
 		
+		Dim NextIndex As Integer
 		If lstBM.SelectedIndex = lstBM.Items.Count() - 1 Then
-			lstBM.SelectedIndex = 0
+			NextIndex = 0
 		Else
-			lstBM.SelectedIndex = lstBM.SelectedIndex + 1
+			NextIndex = lstBM.SelectedIndex + 1
 		End If
+		' The list selects several at once, where setting SelectedIndex only adds to the selection.
+		lstBM.ClearSelected()
+		lstBM.SelectedIndex = NextIndex
 		
 		Return TextToSeconds(lstBM.Text)
 		

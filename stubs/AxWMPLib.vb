@@ -45,10 +45,10 @@ Namespace WMPLib
         End Sub
 
         Public Sub [stop]()
-            currentPosition = 0
             If mPlayer.playState = WMPPlayState.wmppsPlaying OrElse mPlayer.playState = WMPPlayState.wmppsPaused Then
                 mPlayer.SetState(WMPPlayState.wmppsStopped)
             End If
+            currentPosition = 0
         End Sub
 
         Public Property currentPosition As Double

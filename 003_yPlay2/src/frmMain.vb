@@ -217,6 +217,7 @@ Partial Friend Class frmMain
         PreviewFiles = Nothing
         CurrentFile = Filename
         Paused = False
+        PauseAfter = False
         Player.URL = Filename
         Player.Ctlcontrols.play()
         PlayerIsPlaying = True
@@ -712,6 +713,7 @@ Partial Friend Class frmMain
     ''' Moves a file on disk; the playlists, the ratings, the cache and the shown list follow it.
     ''' </summary>
     Private Sub MoveFile(ByVal Filename As String, ByVal NewFilename As String)
+        If NewFilename = Filename Then Exit Sub
         Try
             File.Move(Filename, NewFilename)
         Catch ex As Exception
@@ -724,10 +726,12 @@ Partial Friend Class frmMain
         Dim si As clsSongInfo = cCache(Filename)
         cCache.Remove(Filename)
         cCache.Add(NewFilename, si)
+        ' Collection keys ignore case: the old entry goes first, and the new one takes its place.
         For Each col As Collection In {AllFilesCol, FilesCol}
-            If col.Contains(Filename) Then
-                col.Add(NewFilename, NewFilename, Filename)
-                col.Remove(Filename)
+            Dim i As Integer = col.Cast(Of String).ToList.IndexOf(Filename) + 1
+            If i > 0 Then
+                col.Remove(i)
+                If i > col.Count Then col.Add(NewFilename, NewFilename) Else col.Add(NewFilename, NewFilename, i)
             End If
         Next
         Dim lvi As ListViewItem = ListFiles.Items(Filename)

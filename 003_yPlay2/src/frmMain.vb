@@ -837,7 +837,7 @@ Partial Friend Class frmMain
     End Sub
 
     Private Sub ShowFileOnDiskToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ShowFileOnDiskToolStripMenuItem.Click
-        If SelectedFile() <> "" Then Process.Start(Path.GetDirectoryName(SelectedFile))
+        If SelectedFile() <> "" Then OpenInShell(Path.GetDirectoryName(SelectedFile))
     End Sub
 
     Private Sub FindOnYoutubeToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles FindOnYoutubeToolStripMenuItem.Click
@@ -846,7 +846,19 @@ Partial Friend Class frmMain
         Dim si As clsSongInfo = cCache(f)
         Dim sQuery As String = Trim(si.Artist & " " & si.Title)
         If sQuery = "" Then sQuery = cFile.Fileroot(f)
-        Process.Start("https://www.youtube.com/results?search_query=" & Uri.EscapeDataString(sQuery))
+        OpenInShell("https://www.youtube.com/results?search_query=" & Uri.EscapeDataString(sQuery))
+    End Sub
+
+    ''' <summary>
+    ''' Opens a folder in the system's file browser or an address in the default browser.
+    ''' </summary>
+    Private Sub OpenInShell(ByVal Target As String)
+        Try
+            Process.Start(Target)
+        Catch ex As Exception
+            cLog.AddAction(ex, Reflection.MethodBase.GetCurrentMethod)
+            MsgBox("Could not open " & Target & ": " & ex.Message, MsgBoxStyle.Exclamation, ProgName)
+        End Try
     End Sub
 #End Region
 

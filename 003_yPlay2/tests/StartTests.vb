@@ -13,6 +13,9 @@ Public Class StartTests
             Assert.Equal({"a.mp3", "b.mp3", "c.mp3"}, Names(f.ListFiles))
             WaitFor(Function() f.ListFiles.Items(2).SubItems(3).Text = "00:03")
             Assert.Equal("128", f.ListFiles.Items(0).SubItems(4).Text)
+            Raise(f.TimerUpdate, "OnTick", EventArgs.Empty)
+            Assert.False(f.TimerUpdate.Enabled)
+            Assert.NotNull(f.Updater)
         End Using
         Assert.True(File.Exists(Path.Combine(DATAPATH, "yPlay2Cache.xml")))
     End Sub

@@ -13,12 +13,25 @@ Public Class clsListViewSort
         Dim sX As String = CellText(x), sY As String = CellText(y)
         Dim dX, dY As Double
         Dim ret As Integer
-        If Double.TryParse(sX, dX) AndAlso Double.TryParse(sY, dY) Then
+        If TryNumber(sX, dX) AndAlso TryNumber(sY, dY) Then
             ret = dX.CompareTo(dY)
         Else
             ret = String.Compare(sX, sY, StringComparison.CurrentCultureIgnoreCase)
         End If
         Return If(Order = SortOrder.Descending, -ret, ret)
+    End Function
+
+    ''' <summary>
+    ''' A cell's number: a time ("mm:ss" or "h:mm:ss") in seconds, a bitrate without its " VBR".
+    ''' </summary>
+    Private Function TryNumber(ByVal Text As String, ByRef Value As Double) As Boolean
+        Value = 0
+        For Each sPart As String In Text.Replace(" VBR", "").Split(":"c)
+            Dim d As Double
+            If Not Double.TryParse(sPart, d) Then Return False
+            Value = Value * 60 + d
+        Next
+        Return True
     End Function
 
     Private Function CellText(ByVal Item As Object) As String

@@ -30,6 +30,16 @@ Friend Class frmBookmarks
 		
 	End Sub
 	
+	Private Sub frmBookmarks_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+		
+		' The close box hides the window as Exit does.
+		If eventArgs.CloseReason = System.Windows.Forms.CloseReason.UserClosing Then
+			eventArgs.Cancel = True
+			Me.Hide()
+		End If
+		
+	End Sub
+	
 	Private Sub cmdJump_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdJump.Click
 		
 		If lstBM.SelectedIndex > - 1 Then

@@ -19,6 +19,7 @@ Partial Friend Class frmMain
     Private StopCopy As Boolean
     Private Copying As Boolean
     Private DraggingPL As Boolean
+    Private DraggedPL As Integer
     Private Filling As Boolean
     Private SuppressPLChange As Boolean
 #End Region
@@ -418,6 +419,7 @@ Partial Friend Class frmMain
     End Sub
 
     Private Sub PreviewFilesToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles PreviewFilesToolStripMenuItem.Click
+        If SelectedFile() = "" Then Exit Sub
         PreviewFiles = New Queue(Of String)(SelectedFiles.Cast(Of String))
         PlayNextPreview()
     End Sub
@@ -452,7 +454,7 @@ Partial Friend Class frmMain
     End Sub
 
     Private Sub tsmSetBookmark_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsmSetBookmark.Click
-        If CurrentFile <> "" Then fBM.AddBookmark(Player.Ctlcontrols.currentPosition)
+        If PlayerIsPlaying Then fBM.AddBookmark(Player.Ctlcontrols.currentPosition)
     End Sub
 
     Private Sub tsmNextBookmark_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsmNextBookmark.Click
@@ -680,6 +682,7 @@ Partial Friend Class frmMain
     ''' Gives the file a new name in its folder, keeping its extension.
     ''' </summary>
     Friend Sub RenameFile(ByVal Filename As String, ByVal NewName As String)
+        If cFile.StripBadFileChar(NewName) = "" Then Exit Sub
         MoveFile(Filename, Path.Combine(Path.GetDirectoryName(Filename), cFile.StripBadFileChar(NewName) & Path.GetExtension(Filename)))
     End Sub
 
@@ -985,6 +988,7 @@ Partial Friend Class frmMain
             ShowPlaylist(cPlaylists(lvi.Tag))
         ElseIf e.Button = MouseButtons.Left Then
             mvarEditingPL = lvi.Tag
+            DraggedPL = lvi.Tag
             DraggingPL = True
         End If
     End Sub
@@ -996,8 +1000,8 @@ Partial Friend Class frmMain
         If Not DraggingPL Then Exit Sub
         DraggingPL = False
         Dim lvi As ListViewItem = ListPL.GetItemAt(e.X, e.Y)
-        If lvi Is Nothing OrElse lvi.Tag = mvarEditingPL Then Exit Sub
-        cPlaylists.MovePLAfter(mvarEditingPL, lvi.Tag)
+        If lvi Is Nothing OrElse lvi.Tag = DraggedPL Then Exit Sub
+        cPlaylists.MovePLAfter(DraggedPL, lvi.Tag)
         PlaylistsChanged()
     End Sub
 
@@ -1056,7 +1060,7 @@ Partial Friend Class frmMain
     End Sub
 
     Private Sub tsmRescan_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsmRescan.Click
-        If EditingPL() Is Nothing Then Exit Sub
+        If EditingPL() Is Nothing OrElse Not EditingPL.IsVirtual Then Exit Sub
         EditingPL.Rescan()
         PlaylistsChanged()
     End Sub

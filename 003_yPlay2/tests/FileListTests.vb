@@ -46,6 +46,15 @@ Public Class FileListTests
             Assert.Equal({"a.mp3", "c.mp3", "b.mp3"}, Names(f.ListFiles))
             f.ShowUnsortedListToolStripMenuItem.PerformClick()
             Assert.Equal({"a.mp3", "b.mp3", "c.mp3"}, Names(f.ListFiles))
+            ' Len and Bitrate sort by their numbers: a time from an hour on, a VBR bitrate.
+            For i As Integer = 0 To 2
+                f.ListFiles.Items(i).SubItems(3).Text = {"20:00", "1:01:00", "00:02"}(i)
+                f.ListFiles.Items(i).SubItems(4).Text = {"128", "320", "96 VBR"}(i)
+            Next
+            For Each intCol As Integer In {3, 4}
+                Raise(f.ListFiles, "OnColumnClick", New ColumnClickEventArgs(intCol))
+                Assert.Equal({"c.mp3", "a.mp3", "b.mp3"}, Names(f.ListFiles))
+            Next
         End Using
     End Sub
 
@@ -99,6 +108,7 @@ Public Class FileListTests
             SelectOnly(f, "a.mp3")
             f.RateSelectedToolStripMenuItem.DropDownItems(3).PerformClick()
             f.RenameFile(Path.Combine(sMusic, "a.mp3"), "New: Name?")
+            f.RenameFile(Path.Combine(sMusic, "b.mp3"), "?:*")
             Assert.Equal({"b.mp3", "New Name.mp3"}, Directory.GetFiles(sMusic).Select(AddressOf Path.GetFileName).OrderBy(Function(s) s))
             Dim lvi As ListViewItem = f.ListFiles.Items(0)
             Assert.Equal({"New Name.mp3", "4"}, {lvi.Text, lvi.SubItems(9).Text})

@@ -169,6 +169,29 @@ Public Class PlaybackTests
         Using f As frmMain = StartForm()
             f.cmdPlay.PerformClick()
             Assert.Equal({"00:01", "00:03"}, f.fBM.lstBM.Items.Cast(Of String))
+            f.cmdStop.PerformClick()
+            f.tsmSetBookmark.PerformClick()
+            Assert.Equal({"00:01", "00:03"}, f.fBM.lstBM.Items.Cast(Of String))
+        End Using
+    End Sub
+
+    <Fact>
+    Sub BookmarksWindowClosedByTheUserShowsAgainAndJumps()
+        NewLongSetup()
+        Using f As frmMain = StartForm()
+            f.cmdPlay.PerformClick()
+            f.cmdPause.PerformClick()
+            f.Player.Ctlcontrols.currentPosition = 2
+            f.tsmSetBookmark.PerformClick()
+            f.tsmListBookmarks.PerformClick()
+            f.fBM.Close()
+            f.tsmListBookmarks.PerformClick()
+            Assert.True(f.fBM.Visible)
+            f.Player.Ctlcontrols.currentPosition = 4
+            f.fBM.lstBM.SelectedIndex = 0
+            f.fBM.cmdJump.PerformClick()
+            Assert.Equal(2.0, f.Player.Ctlcontrols.currentPosition)
+            f.fBM.Dispose()
         End Using
     End Sub
 
@@ -212,10 +235,13 @@ Public Class PlaybackTests
         NewSetup("a.mp3", "b.mp3", "c.mp3")
         Using f As frmMain = StartForm()
             Dim l As List(Of String) = Starts(f)
+            f.cmdPlay.PerformClick()
+            f.PreviewFilesToolStripMenuItem.PerformClick() ' nothing selected
+            Assert.Equal(WMPPlayState.wmppsPlaying, f.Player.playState)
             SelectOnly(f, "a.mp3", "c.mp3")
             f.PreviewFilesToolStripMenuItem.PerformClick()
             WaitFor(Function() Stopped(f), 4)
-            Assert.Equal({"a.mp3", "c.mp3"}, l)
+            Assert.Equal({"a.mp3", "a.mp3", "c.mp3"}, l)
         End Using
     End Sub
 

@@ -67,6 +67,7 @@ Public Class PlaylistTests
             Assert.Equal("One", f.ListPL.SelectedItems.Cast(Of ListViewItem).Single.Text)
             Assert.Equal({"b.mp3"}, Names(f.ListFiles))
             Mouse(f, "OnMouseDown", MouseButtons.Left, 0)
+            ShowPL(f, 2) ' the selection follows the pointer while the button is down
             Mouse(f, "OnMouseUp", MouseButtons.Left, 2)
             Assert.Equal({"One", "Two", "All tracks"}, PLs(f))
             AfterRestart(f, Sub(f2) Assert.Equal({"One", "Two", "All tracks"}, PLs(f2)))
@@ -106,15 +107,18 @@ Public Class PlaylistTests
         Directory.CreateDirectory(sDir)
         MakeMp3(Path.Combine(sDir, "x.mp3"))
         Using f As frmMain = StartForm()
-            f.NewPlaylist("Dir")
+            f.NewPlaylist("Dir").AddFile(Path.Combine(sDir, "x.mp3"))
             ShowPL(f, 1)
-            f.SetPLFolder(sDir)
+            f.tsmRescan.PerformClick()
             Assert.Equal({"x.mp3"}, Names(f.ListFiles))
+            MakeMp3(Path.Combine(sDir, "z.mp3"))
+            f.SetPLFolder(sDir)
+            Assert.Equal({"x.mp3", "z.mp3"}, Names(f.ListFiles))
             Assert.Contains("<IsVirtual>1</IsVirtual><VirtualFolder><![CDATA[" & sDir & "]]>", Xml)
             MakeMp3(Path.Combine(sDir, "y.mp3"))
             f.tsmRescan.PerformClick()
-            Assert.Equal({"x.mp3", "y.mp3"}, Names(f.ListFiles))
-            Assert.Equal({"1", "2"}, Counts(f))
+            Assert.Equal({"x.mp3", "y.mp3", "z.mp3"}, Names(f.ListFiles))
+            Assert.Equal({"1", "3"}, Counts(f))
         End Using
     End Sub
 

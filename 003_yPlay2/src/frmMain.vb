@@ -682,8 +682,9 @@ Partial Friend Class frmMain
     ''' Gives the file a new name in its folder, keeping its extension.
     ''' </summary>
     Friend Sub RenameFile(ByVal Filename As String, ByVal NewName As String)
-        If cFile.StripBadFileChar(NewName) = "" Then Exit Sub
-        MoveFile(Filename, Path.Combine(Path.GetDirectoryName(Filename), cFile.StripBadFileChar(NewName) & Path.GetExtension(Filename)))
+        NewName = cFile.StripBadFileChar(NewName)
+        If NewName = "" Then Exit Sub
+        MoveFile(Filename, Path.Combine(Path.GetDirectoryName(Filename), NewName & Path.GetExtension(Filename)))
     End Sub
 
     Private Sub tsmRenameFromInfo_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsmRenameFromInfo.Click, RenameUsingArtistAlbumTrackTitleToolStripMenuItem.Click, RenameUsingAlbumTrackArtistTitleToolStripMenuItem.Click

@@ -80,7 +80,7 @@ Public Class clsCache
         Next ci
         st.Append("</YPLAYCACHE>")
         s = st.ToString
-        cFile.WriteTextFile(System.IO.Path.Combine(DATAPATH, CacheFile), s, False)
+        Save = cFile.WriteTextFile(System.IO.Path.Combine(DATAPATH, CacheFile), s, False)
         Exit Function
 ErrorHandler:
         cLog.AddAction(Err, System.Reflection.MethodBase.GetCurrentMethod)
@@ -89,7 +89,7 @@ ErrorHandler:
 
     Function Load() As Boolean
         Dim s As String = ""
-        cFile.LoadTextFile(System.IO.Path.Combine(DATAPATH, CacheFile), s, False)
+        Load = cFile.LoadTextFile(System.IO.Path.Combine(DATAPATH, CacheFile), s, False)
         Dim sArr(1) As String
         ' Loading replaces rather than merges. When the file holds duplicate filenames, the last
         ' one wins.

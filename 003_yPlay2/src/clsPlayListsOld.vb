@@ -107,6 +107,7 @@ Class clsPlayListsOld
                 If .Contains(Filename) Then
                     .Remove(Filename)
                 End If
+                BeforeFilename = StripMusicFolder(BeforeFilename)
                 If .Contains(BeforeFilename) Then
                     .Add(Filename, Filename, BeforeFilename)
                 Else
@@ -137,10 +138,10 @@ Class clsPlayListsOld
                 sb.AppendLine(CStr(i) & ":*" & FolderName(i))
             Else
                 With Playlist(i)
+                    LastFilename = ""
                     For j = 1 To .Count
                         s = Playlists(i).Item(j)
-                        ' An entry equal to the last one written is skipped. LastFilename carries
-                        ' over between playlists.
+                        ' An entry equal to the last one written in the same playlist is skipped.
                         If (s <> LastFilename) Then
                             sb.AppendLine(CStr(i) & ":" & s)
                             LastFilename = s
@@ -197,7 +198,7 @@ ErrorHandler:
                             data = FileWithFullPath(data)
                             ' A duplicate key raises an error. The handler logs it and resumes, so
                             ' that line is skipped.
-                            Playlists(j).Add(data, data)
+                            Playlists(j).Add(data, StripMusicFolder(data))
                         End If
                     End If
                 End If

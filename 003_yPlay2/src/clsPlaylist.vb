@@ -135,19 +135,23 @@ Public Class clsPlaylist
     End Sub
 
     ''' <summary>
-    ''' The new entry goes before the entry keyed by BeforeFilename's file name. If no such key
-    ''' exists, Add throws and the error is logged. The file is then left out, even if it was in the
-    ''' list before.
+    ''' The new entry goes before the entry keyed by BeforeFilename, stripped as the keys are. If no
+    ''' such key exists, the entry goes to the end.
     ''' </summary>
     Public Sub InsertFile(ByVal Filename As String, ByVal BeforeFilename As String)
         Try
 
             Filename = StripMusicFolder(Filename)
+            BeforeFilename = StripMusicFolder(BeforeFilename)
 
             If mvarFilenames.Contains(Filename) Then
                 mvarFilenames.Remove(Filename)
             End If
-            mvarFilenames.Add(Filename, Filename, SJVars.clsShared.cFile.FileOnly(BeforeFilename))
+            If mvarFilenames.Contains(BeforeFilename) Then
+                mvarFilenames.Add(Filename, Filename, BeforeFilename)
+            Else
+                mvarFilenames.Add(Filename, Filename)
+            End If
 
         Catch ex As Exception
             SJVars.clsShared.cLog.AddAction(ex, Reflection.MethodBase.GetCurrentMethod())

@@ -88,10 +88,14 @@ Public Class clsPlaylists
             If colPL.Contains(key) Then
                 colPL.Remove(key)
             End If
-            ' A SortOrder of 0 or less becomes one past the count after any replacement. With
-            ' three other playlists it becomes 4.
+            ' A SortOrder of 0 or less becomes one past the count after any replacement, or past
+            ' the highest SortOrder held, so the playlist sorts last. With three other playlists
+            ' numbered 0 to 2 it becomes 4.
             If cPL.SortOrder <= 0 Then
                 cPL.SortOrder = colPL.Count + 1
+                For Each cOther As clsPlaylist In colPL
+                    If cOther.SortOrder >= cPL.SortOrder Then cPL.SortOrder = cOther.SortOrder + 1
+                Next
             End If
             colPL.Add(cPL, key)
             AddPL = True
@@ -373,6 +377,7 @@ Public Class clsPlaylists
         Do
             'ASSUMPTION: Already mostly sorted
             sortedOK = True
+            LastSortOrder = -1
             For i As Integer = startpos To colPL.Count
                 cPL = colPL(i)
                 If cPL.SortOrder < LastSortOrder Then
@@ -383,6 +388,7 @@ Public Class clsPlaylists
                     ' it, keeping its key.
                     colPL.Add(cPL, cPL.ID, i - 1)
                 End If
+                LastSortOrder = cPL.SortOrder
             Next
             Count += 1
 

@@ -164,6 +164,7 @@ Public Class clsSkin
             ' If the loop fails partway, the icons cut so far remain and the result is False.
             cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try
+        bmpIcons.Dispose()
         Return ret
     End Function
 

@@ -68,7 +68,7 @@ Friend Class frmBookmarks
 		CurrentFile = SJVars.clsShared.cFile.FileOnly(Filename)
 		
 		If InStr(CurrentFile, "-") > 0 Then
-			Dim DispName As String = Mid(CurrentFile, InStrRev(CurrentFile, "-"))
+			Dim DispName As String = Mid(CurrentFile, InStrRev(CurrentFile, "-") + 1)
 			DispName = SJVars.clsShared.cFile.Fileroot(DispName)
 			DispName = Trim(DispName)
 			Me.Text = "Bookmarks for " & DispName
@@ -175,7 +175,7 @@ Friend Class frmBookmarks
 	
 	Private Function TextToSeconds(ByVal Text As String) As Double
 		
-		Dim NewTime As Single
+		Dim NewTime As Double
 		' Five-character text is read as mm:ss, so "03:25" gives 205 seconds; other text is parsed
 		' as h:mm:ss. Only whole seconds within one day come back.
 		If Len(Text) = 5 Then

@@ -210,6 +210,17 @@ Public Class PlaylistTests
             Assert.Equal({"x.mp3"}, Names(f.ListFiles))
             Assert.Contains("<IsVirtual>1</IsVirtual><VirtualFolder><![CDATA[" & sDir & "]]>", Xml)
         End Using
+
+        ' The old lists key a loaded entry by its stripped name and save each playlist whole.
+        Dim sA As String = Path.Combine(sMusic, "a.mp3")
+        File.WriteAllText(sTxt, "1:a.mp3" & vbNewLine & "2:a.mp3")
+        Dim cOld As New clsPlayListsOld
+        cOld.LoadPL(sTxt)
+        cOld.SavePL()
+        Assert.Equal({"1:" & sA, "2:" & sA}, File.ReadAllLines(sTxt))
+        cOld.RemoveFromPL(1, sA)
+        cOld.AddToPL(2, sA)
+        Assert.Equal({0, 1}, {cOld.PL(1).Count, cOld.PL(2).Count})
     End Sub
 
     <Fact>

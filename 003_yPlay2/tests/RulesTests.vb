@@ -49,6 +49,7 @@ Public Class RulesTests
         Dim cPL As New clsPlaylist With {.ID = 7, .Title = "Mine & more"}
         cPL.AddFile(Path.Combine(sMusic, "a.mp3"))
         cPL.AddFile(sOutside)
+        cPL.InsertFile(sOutside, "gone.mp3") ' an anchor not in the list puts it last
         cPLs.AddPL(cPL)
         cPLs.SetRating("a.mp3", 4)
         cPLs.SetRating(sOutside, 2)
@@ -64,6 +65,14 @@ Public Class RulesTests
         Assert.True(cLoaded.PlayListByIndex(1).IsVirtual)
         Assert.Equal(4, cLoaded.RatingByFilename(Path.Combine(sMusic, "a.mp3")))
         Assert.Equal(2, cLoaded.RatingByFilename("o.mp3"))
+
+        ' Sort follows SortOrder, and a new playlist sorts after every other, also after one left
+        ' with a high SortOrder.
+        cLoaded.AddPL(New clsPlaylist With {.ID = cLoaded.RandomIDCode, .Title = "Top", .SortOrder = 1})
+        cLoaded.AddPL(New clsPlaylist With {.ID = cLoaded.RandomIDCode, .Title = "Last", .SortOrder = 9})
+        cLoaded.AddPL(New clsPlaylist With {.ID = cLoaded.RandomIDCode, .Title = "New"})
+        cLoaded.Sort()
+        Assert.Equal({"All tracks", "Top", "Mine & more", "Last", "New"}, cLoaded.Cast(Of clsPlaylist).Select(Function(p) p.Title))
     End Sub
 
     <Fact>
@@ -116,7 +125,7 @@ Public Class RulesTests
         Using fBM As New frmBookmarks
             fBM.LoadAllBookmarks()
             fBM.ReadBookmarks("/other/Artist - Song.mp3")
-            Assert.Equal("Bookmarks for - Song", fBM.Text)
+            Assert.Equal("Bookmarks for Song", fBM.Text)
             Assert.Equal(2, fBM.BMCount)
             Assert.Equal(3725.0, fBM.NextBookmark())
         End Using

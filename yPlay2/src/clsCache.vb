@@ -94,7 +94,7 @@ ErrorHandler:
         ' Loading replaces rather than merges. When the file holds duplicate filenames, the last
         ' one wins.
         Clear()
-        CType(cHtml, SJXmlP.clsXml).ExtractXMLArray(s, "<YPLAYCACHE>", "</YPLAYCACHE>", "</ITEM>", sArr)
+        cHtml.ExtractXMLArray(s, "<YPLAYCACHE>", "</YPLAYCACHE>", "</ITEM>", sArr)
         Dim i As Integer
         Dim ci As clsSongInfo
         For i = 0 To UBound(sArr)

@@ -184,9 +184,9 @@ Public Class clsSkin
     ''' <summary>
     ''' Collection indexes start at 1, so index 1 gives icon cell 0.
     ''' </summary>
-    Default ReadOnly Property smallicon(Index As Integer) As Bitmap
+    Default ReadOnly Property SmallIcon(Index As Integer) As Bitmap
         Get
-            smallicon = DirectCast(colsmallicons.item(Index), Bitmap)
+            SmallIcon = DirectCast(colSmallIcons.Item(Index), Bitmap)
         End Get
     End Property
 

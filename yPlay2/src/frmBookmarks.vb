@@ -188,10 +188,6 @@ Friend Class frmBookmarks
 	End Function
 	
 	Private Sub lstBM_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles lstBM.MouseDown
-		Dim Button As Short = eventArgs.Button \ &H100000
-		Dim Shift As Short = System.Windows.Forms.Control.ModifierKeys \ &H10000
-		Dim X As Single = VB6.PixelsToTwipsX(eventArgs.X)
-		Dim Y As Single = VB6.PixelsToTwipsY(eventArgs.Y)
 		
 		If lstBM.SelectedItems.Count > 0 Then
 			cmdDelete.Enabled = True

@@ -100,8 +100,6 @@ Class clsPlayListsOld
     ''' </summary>
     Public Sub InsertIntoPL(PLIdx As Integer, Filename As String, BeforeFilename As String)
         If (PLIdx > 0 AndAlso Not UseFolderForPL(PLIdx)) Then
-            Dim i As Integer
-
             With Playlist(PLIdx)
                 Filename = StripMusicFolder(Filename)
                 If .Contains(Filename) Then
@@ -175,14 +173,12 @@ ErrorHandler:
         Dim lines() As String
         Dim i As Integer
         Dim j As Integer
-        Dim k As Integer
-        Dim tmp As String
+        Dim text As String
 
-        tmp = ""
-        cFile.LoadTextFile(PLFilename, tmp, False)
-        If (tmp <> "") Then
-            filen = tmp
-            lines = Split(filen, vbNewLine)
+        text = ""
+        cFile.LoadTextFile(PLFilename, text, False)
+        If (text <> "") Then
+            lines = Split(text, vbNewLine)
             For i = 0 To UBound(lines)
                 ' The limit of 2 keeps later colons in the path, so "3:C:\Music\a.mp3" gives index
                 ' 3 and path "C:\Music\a.mp3". Lines without a colon are ignored.
@@ -215,7 +211,7 @@ ErrorHandler:
     ''' Every slot, index 0 included, gets a collection, so PL(i) never returns Nothing for 0 to
     ''' 100.
     ''' </summary>
-    Private Sub Class_Initialize_Renamed()
+    Private Sub CreatePlaylists()
         Dim i As Integer
 
         For i = 0 To mvarMAX_PL
@@ -224,7 +220,7 @@ ErrorHandler:
     End Sub
 
     Public Sub New()
-        Class_Initialize_Renamed()
+        CreatePlaylists()
     End Sub
 
     Private Sub FillPlaylistFromFolder(PLIdx As Integer, Folder As String)

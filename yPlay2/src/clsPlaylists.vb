@@ -373,7 +373,6 @@ Public Class clsPlaylists
         Dim LastSortOrder As Integer = -1    'Whatever the first one is!
         Dim sortedOK As Boolean
         Dim startpos As Integer = 1
-        Dim Count As Integer = 1
         Do
             'ASSUMPTION: Already mostly sorted
             sortedOK = True
@@ -390,7 +389,6 @@ Public Class clsPlaylists
                 End If
                 LastSortOrder = cPL.SortOrder
             Next
-            Count += 1
 
         Loop Until sortedOK
     End Sub

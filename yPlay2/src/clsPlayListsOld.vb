@@ -168,7 +168,6 @@ ErrorHandler:
     Public Sub LoadPL(PLFilename As String)
         On Error GoTo ErrorHandler
         Dim data As String
-        Dim filen As String
         Dim line() As String
         Dim lines() As String
         Dim i As Integer
